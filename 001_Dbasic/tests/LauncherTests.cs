@@ -33,7 +33,7 @@ public class LauncherTests : IDisposable
 		Directory.SetCurrentDirectory(folder);
 	}
 
-	// Runs the program, one step a tick; a message box is answered with `answer`. After the last
+	// Runs the program, one step a tick; a message box (any form not its own) is answered with `answer`. After the last
 	// step the test closes the main form if the program has not ended by itself.
 	private b4p Run(DialogResult answer, params Action<b4p>[] steps)
 	{
@@ -67,7 +67,7 @@ public class LauncherTests : IDisposable
 		{
 			foreach (Form form in new List<Form>(System.Linq.Enumerable.Cast<Form>(Application.OpenForms)))
 			{
-				if (form.Text == "Basic4ppc" && form.Visible)
+				if (!(form is CEnhancedForm) && form.Visible)
 				{
 					errorBoxes.Add(form.Text);
 					form.DialogResult = answer;
