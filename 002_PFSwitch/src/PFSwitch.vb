@@ -8,7 +8,7 @@ Module PFSwitch
         ''' </summary>
         Private Declare Function SndSetSound Lib "aygshell.dll" (ByVal seSoundEvent As SoundEvent, ByRef pSoundFileInfo As SNDFILEINFO, ByVal fSuppressUI As Boolean) As UInteger
         Private Declare Function SndGetSound Lib "aygshell.dll" (ByVal seSoundEvent As SoundEvent, ByRef pSoundFileInfo As SNDFILEINFO) As UInteger
-        Private Declare Function waveOutSetVolume Lib "coredll.dll" (ByVal device As IntPtr, ByVal volume As Long) As Integer
+        Private Declare Function waveOutSetVolume Lib "coredll.dll" (ByVal device As IntPtr, ByVal volume As Integer) As Integer
         <System.Runtime.InteropServices.DllImport("coredll")> Private Sub AudioUpdateFromRegistry()
         End Sub
 
@@ -193,7 +193,7 @@ Module PFSwitch
         retval = waveOutSetVolume(IntPtr.Zero, vol)
     End Sub
 
-    Public Sub RingerSetVolume(ByVal outt As Long, out2 As Integer)
+    Public Sub RingerSetVolume(ByVal outt As Integer, out2 As Integer)
         '''saves to registry "ControlPanel\Volume"
         Dim myReg As Microsoft.Win32.RegistryKey
         Dim rKeysolume As String = "ControlPanel\Volume"
@@ -203,16 +203,18 @@ Module PFSwitch
         ' handle.
         myReg = cu.OpenSubKey(rKeysolume, True)
         If myReg Is Nothing Then
-            cu.CreateSubKey(rKeysolume)
+            cu.CreateSubKey(rKeysolume).Close()
             myReg = cu.OpenSubKey(rKeysolume, True)
         End If
         myReg.SetValue("Ringer", outt)
+        myReg.Close()
         myReg = cu.OpenSubKey(rKeyring, True)
         If myReg Is Nothing Then
-            cu.CreateSubKey(rKeyring)
+            cu.CreateSubKey(rKeyring).Close()
             myReg = cu.OpenSubKey(rKeyring, True)
         End If
         myReg.SetValue("InitVol", out2)
+        myReg.Close()
         ''update the volume properties
         AudioUpdateFromRegistry()
         cu.Close()
@@ -226,20 +228,22 @@ Module PFSwitch
             Dim cu As RegistryKey = Microsoft.Win32.Registry.CurrentUser
             myReg = cu.OpenSubKey(sKey, True)
             If myReg Is Nothing Then
-                cu.CreateSubKey(sKey)
+                cu.CreateSubKey(sKey).Close()
                 myReg = cu.OpenSubKey(sKey, True)
             End If
             myReg.SetValue(key3, val)
+            myReg.Close()
             cu.Close()
         Else
             '''HKEY_LOCAL_MACHINE
             Dim hkml As RegistryKey = Microsoft.Win32.Registry.LocalMachine
             myReg = hkml.OpenSubKey(sKey, True)
             If myReg Is Nothing Then
-                hkml.CreateSubKey(sKey)
+                hkml.CreateSubKey(sKey).Close()
                 myReg = hkml.OpenSubKey(sKey, True)
             End If
             myReg.SetValue(key3, val)
+            myReg.Close()
             hkml.Close()
         End If
     End Sub

@@ -60,7 +60,7 @@ Public Class PFSwitchTests
     Public Sub NormalWithVolumesSetsCallAndRingerBands(volume As String, wave As Integer, initVol As Integer)
         Assert.Equal("0", Run("normal", volume, volume))
         Assert.Equal(String.Format("0x{0:X8}", wave), File.ReadAllText("volume").Trim())
-        Assert.Equal(wave.ToString(), Ringer("Ringer").ToString())
+        Assert.Equal(Of Object)(wave, Ringer("Ringer"))
         Assert.Equal(initVol, Ringer("InitVol"))
     End Sub
 
