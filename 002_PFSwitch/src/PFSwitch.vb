@@ -171,10 +171,10 @@ Module PFSwitch
             End If
         End Sub
 
-    Public Sub MySetVolume(ByVal aa As Integer)
+    Public Sub MySetVolume(ByVal level As Integer)
         Dim retval As Integer
         Dim vol As Long
-        Select Case aa
+        Select Case level
             Case 2
                 ' waveOutSetVolume takes the left channel in the low word and the right in the
                 ' high word. So &H33333333 sets 0x3333 on each channel, 13107 of 65535, or 20%.
@@ -193,58 +193,58 @@ Module PFSwitch
         retval = waveOutSetVolume(IntPtr.Zero, vol)
     End Sub
 
-    Public Sub RingerSetVolume(ByVal outt As Integer, out2 As Integer)
+    Public Sub RingerSetVolume(ByVal ringer As Integer, initVol As Integer)
         '''saves to registry "ControlPanel\Volume"
         Dim myReg As Microsoft.Win32.RegistryKey
-        Dim rKeysolume As String = "ControlPanel\Volume"
-        Dim rKeyring As String = "ControlPanel\SoundCategories\Ring"
+        Dim rKeyVolume As String = "ControlPanel\Volume"
+        Dim rKeyRing As String = "ControlPanel\SoundCategories\Ring"
         Dim cu As RegistryKey = Microsoft.Win32.Registry.CurrentUser
         ' A missing key is created and then reopened, because the value must be set on a writable
         ' handle.
-        myReg = cu.OpenSubKey(rKeysolume, True)
+        myReg = cu.OpenSubKey(rKeyVolume, True)
         If myReg Is Nothing Then
-            cu.CreateSubKey(rKeysolume).Close()
-            myReg = cu.OpenSubKey(rKeysolume, True)
+            cu.CreateSubKey(rKeyVolume).Close()
+            myReg = cu.OpenSubKey(rKeyVolume, True)
         End If
-        myReg.SetValue("Ringer", outt)
+        myReg.SetValue("Ringer", ringer)
         myReg.Close()
-        myReg = cu.OpenSubKey(rKeyring, True)
+        myReg = cu.OpenSubKey(rKeyRing, True)
         If myReg Is Nothing Then
-            cu.CreateSubKey(rKeyring).Close()
-            myReg = cu.OpenSubKey(rKeyring, True)
+            cu.CreateSubKey(rKeyRing).Close()
+            myReg = cu.OpenSubKey(rKeyRing, True)
         End If
-        myReg.SetValue("InitVol", out2)
+        myReg.SetValue("InitVol", initVol)
         myReg.Close()
         ''update the volume properties
         AudioUpdateFromRegistry()
         cu.Close()
     End Sub
 
-    Public Sub WriteRegistry(ByVal key1 As String, ByVal key2 As String, ByVal key3 As String, ByVal val As Integer)
+    Public Sub WriteRegistry(ByVal hive As String, ByVal subKey As String, ByVal valueName As String, ByVal value As Integer)
         Dim myReg as Microsoft.Win32.RegistryKey
-        Dim sKey As String = key2
-        ' Any key1 other than "HKCU" writes under HKEY_LOCAL_MACHINE.
-        If key1 = "HKCU" Then
+        Dim sKey As String = subKey
+        ' Any hive other than "HKCU" writes under HKEY_LOCAL_MACHINE.
+        If hive = "HKCU" Then
             Dim cu As RegistryKey = Microsoft.Win32.Registry.CurrentUser
             myReg = cu.OpenSubKey(sKey, True)
             If myReg Is Nothing Then
                 cu.CreateSubKey(sKey).Close()
                 myReg = cu.OpenSubKey(sKey, True)
             End If
-            myReg.SetValue(key3, val)
+            myReg.SetValue(valueName, value)
             myReg.Close()
             cu.Close()
         Else
             '''HKEY_LOCAL_MACHINE
-            Dim hkml As RegistryKey = Microsoft.Win32.Registry.LocalMachine
-            myReg = hkml.OpenSubKey(sKey, True)
+            Dim hklm As RegistryKey = Microsoft.Win32.Registry.LocalMachine
+            myReg = hklm.OpenSubKey(sKey, True)
             If myReg Is Nothing Then
-                hkml.CreateSubKey(sKey).Close()
-                myReg = hkml.OpenSubKey(sKey, True)
+                hklm.CreateSubKey(sKey).Close()
+                myReg = hklm.OpenSubKey(sKey, True)
             End If
-            myReg.SetValue(key3, val)
+            myReg.SetValue(valueName, value)
             myReg.Close()
-            hkml.Close()
+            hklm.Close()
         End If
     End Sub
 
