@@ -56,13 +56,13 @@ Module PFSwitch
                 ' Cycle order is normal to vibrate to silent to normal. A custom sound file (1)
                 ' counts as normal and goes back to plain sound.
                 Select Case pSndFileInfo.sstType
-                    Case 0
+                    Case SoundType.On
                         pSndFileInfo.sstType = SoundType.Vibrate
-                    Case 1
+                    Case SoundType.File
                         pSndFileInfo.sstType = SoundType.On
-                    Case 2
+                    Case SoundType.Vibrate
                         pSndFileInfo.sstType = SoundType.None
-                    Case 3
+                    Case SoundType.None
                         pSndFileInfo.sstType = SoundType.On
                 End Select
             Else
@@ -71,7 +71,7 @@ Module PFSwitch
                         pSndFileInfo.sstType = SoundType.On
                         ' Volumes are read only for "normal" with at least three arguments. The
                         ' call volume is in sArgs(1) and the ringer volume in sArgs(2).
-                        If Enumerable.Count(sArgs) > 2 Then
+                        If sArgs.Length > 2 Then
                             ' Val returns 0 for non-numeric text, which selects the lowest band. A
                             ' value outside 0 to 101, or a fraction between bands such as 10.5,
                             ' matches no branch and leaves the volume unchanged.
@@ -117,13 +117,13 @@ Module PFSwitch
                     Case "onorvibe"
                         SndGetSound(SoundEvent.All, pSndFileInfo)
                         Select Case pSndFileInfo.sstType
-                            Case 0
+                            Case SoundType.On
                                 pSndFileInfo.sstType = SoundType.Vibrate
-                            Case 1
+                            Case SoundType.File
                                 pSndFileInfo.sstType = SoundType.On
-                            Case 2
+                            Case SoundType.Vibrate
                                 pSndFileInfo.sstType = SoundType.On
-                            Case 3
+                            Case SoundType.None
                                 pSndFileInfo.sstType = SoundType.On
                         End Select
                     ' As with "onorvibe", any state other than normal becomes normal, so this
@@ -131,13 +131,13 @@ Module PFSwitch
                     Case "onoroff"
                         SndGetSound(SoundEvent.All, pSndFileInfo)
                         Select Case pSndFileInfo.sstType
-                            Case 0
+                            Case SoundType.On
                                 pSndFileInfo.sstType = SoundType.None
-                            Case 1
+                            Case SoundType.File
                                 pSndFileInfo.sstType = SoundType.On
-                            Case 2
+                            Case SoundType.Vibrate
                                 pSndFileInfo.sstType = SoundType.On
-                            Case 3
+                            Case SoundType.None
                                 pSndFileInfo.sstType = SoundType.On
                         End Select
                 End Select
@@ -152,7 +152,7 @@ Module PFSwitch
             ' Registry values are applied only when exactly 14 arguments are given. An empty
             ' argument skips that value. CInt throws on non-numeric text, which stops the
             ' remaining writes and the program launch below.
-            If Enumerable.Count(sArgs) = 14 Then
+            If sArgs.Length = 14 Then
                 If sArgs(5) <> "" Then WriteRegistry("HKCU", "ControlPanel\Backlight", "ACTimeout", CInt(sArgs(5)))
                 If sArgs(6) <> "" Then WriteRegistry("HKCU", "ControlPanel\Backlight", "ACTimeoutUnchecked", CInt(sArgs(6)))
                 If sArgs(7) <> "" Then WriteRegistry("HKCU", "ControlPanel\Backlight", "BatteryTimeout", CInt(sArgs(7)))
@@ -166,13 +166,12 @@ Module PFSwitch
 
             ' Launching needs at least five arguments: sArgs(3) is the program and sArgs(4) its
             ' argument string. The launch always runs after the sound and registry changes.
-            If Enumerable.Count(sArgs) > 4 Then
+            If sArgs.Length > 4 Then
                 If sArgs(3) <> "" Then Process.Start(sArgs(3), sArgs(4))
             End If
         End Sub
 
     Public Sub MySetVolume(ByVal level As Integer)
-        Dim retval As Integer
         Dim vol As Long
         Select Case level
             Case 2
@@ -190,7 +189,7 @@ Module PFSwitch
             Case Else
                 vol = &H0
         End Select
-        retval = waveOutSetVolume(IntPtr.Zero, vol)
+        waveOutSetVolume(IntPtr.Zero, vol)
     End Sub
 
     Public Sub RingerSetVolume(ByVal ringer As Integer, initVol As Integer)
@@ -222,14 +221,13 @@ Module PFSwitch
 
     Public Sub WriteRegistry(ByVal hive As String, ByVal subKey As String, ByVal valueName As String, ByVal value As Integer)
         Dim myReg as Microsoft.Win32.RegistryKey
-        Dim sKey As String = subKey
         ' Any hive other than "HKCU" writes under HKEY_LOCAL_MACHINE.
         If hive = "HKCU" Then
             Dim cu As RegistryKey = Microsoft.Win32.Registry.CurrentUser
-            myReg = cu.OpenSubKey(sKey, True)
+            myReg = cu.OpenSubKey(subKey, True)
             If myReg Is Nothing Then
-                cu.CreateSubKey(sKey).Close()
-                myReg = cu.OpenSubKey(sKey, True)
+                cu.CreateSubKey(subKey).Close()
+                myReg = cu.OpenSubKey(subKey, True)
             End If
             myReg.SetValue(valueName, value)
             myReg.Close()
@@ -237,10 +235,10 @@ Module PFSwitch
         Else
             '''HKEY_LOCAL_MACHINE
             Dim hklm As RegistryKey = Microsoft.Win32.Registry.LocalMachine
-            myReg = hklm.OpenSubKey(sKey, True)
+            myReg = hklm.OpenSubKey(subKey, True)
             If myReg Is Nothing Then
-                hklm.CreateSubKey(sKey).Close()
-                myReg = hklm.OpenSubKey(sKey, True)
+                hklm.CreateSubKey(subKey).Close()
+                myReg = hklm.OpenSubKey(subKey, True)
             End If
             myReg.SetValue(valueName, value)
             myReg.Close()
