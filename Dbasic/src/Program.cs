@@ -752,8 +752,7 @@ namespace Dbasic
         htStreams.Add("_main_c1", new CStreamReader((System.IO.Path.Combine(b4pdir, "config.dat")), System.Text.Encoding.ASCII));
         string c1_rlLine;
         c1_rlLine = ((System.IO.StreamReader)htStreams["_main_c1"]).ReadLine();
-        string c1_line = c1_rlLine;
-        var__main_conf = ((c1_rlLine == null ? "@eof@" : c1_line));
+        var__main_conf = c1_rlLine == null ? "@eof@" : c1_rlLine;
         if (htStreams.Contains("_main_c1")) 
         { 
         ((IStream)htStreams["_main_c1"]).Close();
